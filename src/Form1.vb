@@ -23,7 +23,7 @@ Public Class Form1
             MsgBox("Choose an output folder.")
         Else
             Converter.Convert(txtFile.Text, cboFormat.Text, txtFolder.Text)
-            MsgBox("The converted save was written.")
+            MsgBox("Save converted.")
         End If
     End Sub
 End Class
