@@ -4,7 +4,7 @@ Public Class Converter
     Public Shared Sub Convert(ByVal filename As String, ByVal formatTo As String, ByVal output As String)
         Dim buffer As Byte() = File.ReadAllBytes(filename)
 
-        ' The result is never larger than 0x80000 bytes, so To512Ko always fits it.
+        ' A save with data past 0x80000 is kept whole, To512Ko included.
         buffer = Converter.TrimForEZ5(buffer)
 
         If formatTo = "R4" Then
@@ -37,7 +37,7 @@ Public Class Converter
     End Function
 
     Private Shared Function To512Ko(ByRef buffer As Byte()) As Byte()
-        Dim rtnBuffer(524287) As Byte
+        Dim rtnBuffer(Math.Max(buffer.Length, 524288) - 1) As Byte
         Dim j As Integer
 
         For i = 0 To buffer.Length - 1
@@ -58,7 +58,7 @@ Public Class Converter
     Private Shared Function TrimForEZ5(ByRef buffer As Byte()) As Byte()
         Dim padder As Byte = buffer(buffer.Length - 1)
         Dim offset As Integer = 0
-        Dim factors As Integer() = {&H200, &H2000, &H8000, &H10000, &H40000, &H80000}
+        Dim factors As Integer() = {&H200, &H2000, &H8000, &H10000, &H40000, &H80000, buffer.Length}
 
         ' If every byte equals padder, offset stays 0 and the result is 0x200 bytes of it.
         For i = buffer.Length - 1 To 0 Step -1

@@ -29,6 +29,7 @@ Public Class ConverterTests
         Dim result = Run(&H1234, &H3000, 0, "R4", "game.sav")
         Assert.Equal(&H80000, result.Length)
         Assert.True(Filled(result, &H2000, &HFF))
+        Assert.Equal(&H90000, Run(&H80000, &H90000, 0, "R4", "game.sav").Length)
     End Sub
 
     <Fact>
