@@ -52,13 +52,13 @@ Public Class Converter
 
     ''' <summary>
     ''' Drops the trailing run of the file's last byte value, then rounds the kept length up to the
-    ''' next size in factors and refills the gap with that byte. Example: last differing byte at
+    ''' next of the sizes and refills the gap with that byte. Example: last differing byte at
     ''' 0x1234 gives an 8 KB (0x2000) result.
     ''' </summary>
     Private Shared Function TrimForEZ5(ByRef buffer As Byte()) As Byte()
         Dim padder As Byte = buffer(buffer.Length - 1)
         Dim offset As Integer = 0
-        Dim factors As Integer() = {&H200, &H2000, &H8000, &H10000, &H40000, &H80000, buffer.Length}
+        Dim sizes As Integer() = {&H200, &H2000, &H8000, &H10000, &H40000, &H80000, buffer.Length}
 
         ' If every byte equals padder, offset stays 0 and the result is 0x200 bytes of it.
         For i = buffer.Length - 1 To 0 Step -1
@@ -68,18 +68,18 @@ Public Class Converter
             End If
         Next
 
-        Dim factorIndex As Integer = 0
+        Dim sizeIndex As Integer = 0
 
-        While offset >= factors(factorIndex)
-            factorIndex += 1
+        While offset >= sizes(sizeIndex)
+            sizeIndex += 1
         End While
 
-        Dim trimmedBuffer(factors(factorIndex) - 1) As Byte
+        Dim trimmedBuffer(sizes(sizeIndex) - 1) As Byte
 
         For j = 0 To offset
             trimmedBuffer(j) = buffer(j)
         Next
-        For j = offset + 1 To factors(factorIndex) - 1
+        For j = offset + 1 To sizes(sizeIndex) - 1
             trimmedBuffer(j) = padder
         Next
 
